@@ -3,13 +3,13 @@ Public Class Form1
 
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Bt_sport.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "\images\p_off.gif")
-        PB03.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "\images\10n.gif")
-        PB02.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "\images\10n.gif")
-        PB01.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "\images\100.gif")
-        PB00.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "\images\t.gif")
-        PB_F.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "\images\F_ON.gif")
-        PB_R.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "\images\R_OFF.gif")
+        Bt_sport.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "/images/p_off.gif")
+        PB03.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "/images/10n.gif")
+        PB02.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "/images/10n.gif")
+        PB01.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "/images/100.gif")
+        PB00.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "/images/t.gif")
+        PB_F.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "/images/F_ON.gif")
+        PB_R.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "/images/R_OFF.gif")
         ' The handlers convert these label texts to numbers, so they must hold 0 before the timers
         ' first read them. Designer texts such as "com1" would not convert.
         Lb1_a.Text = 0
@@ -37,12 +37,12 @@ Public Class Form1
         ' Direction toggles without touching speed; the new value goes out in the next frame.
         If Lb_FR.Text = 0 Then
             Lb_FR.Text = 1
-            PB_F.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "\images\F_OFF.gif")
-            PB_R.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "\images\R_ON.gif")
+            PB_F.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "/images/F_OFF.gif")
+            PB_R.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "/images/R_ON.gif")
         Else
             Lb_FR.Text = 0
-            PB_F.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "\images\F_ON.gif")
-            PB_R.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "\images\R_OFF.gif")
+            PB_F.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "/images/F_ON.gif")
+            PB_R.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "/images/R_OFF.gif")
         End If
     End Sub
     Private Sub Bt_powU_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Bt_powU.MouseDown
@@ -195,12 +195,12 @@ Public Class Form1
                 Catch ex As Exception
                     MessageBox.Show(ex.Message, "エラー")     'Fenetre dielog pour communiquer L'erreur
 
-                    Bt_sport.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "\images\p_off.gif")
+                    Bt_sport.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "/images/p_off.gif")
 
                 End Try
             Else
                 If SerialPort1.IsOpen = True Then                                               'Confirme de quelque se API est ouvert ou pas
-                    Bt_sport.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "\images\p_off.gif")
+                    Bt_sport.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "/images/p_off.gif")
 
                     Try
                         SerialPort1.Close()                                                         'Fermeture du Port
@@ -302,17 +302,17 @@ Public Class Form1
         A_2 = A_buf.Substring(2, 1)
         A_1 = A_buf.Substring(1, 1)
         A_0 = A_buf.Substring(0, 1)
-        Dim bf0 As String = "\images\100.gif"
-        Dim bf1 As String = "\images\101.gif"
-        Dim bf2 As String = "\images\102.gif"
-        Dim bf3 As String = "\images\103.gif"
-        Dim bf4 As String = "\images\104.gif"
-        Dim bf5 As String = "\images\105.gif"
-        Dim bf6 As String = "\images\106.gif"
-        Dim bf7 As String = "\images\107.gif"
-        Dim bf8 As String = "\images\108.gif"
-        Dim bf9 As String = "\images\109.gif"
-        Dim bn As String = "\images\10n.gif"
+        Dim bf0 As String = "/images/100.gif"
+        Dim bf1 As String = "/images/101.gif"
+        Dim bf2 As String = "/images/102.gif"
+        Dim bf3 As String = "/images/103.gif"
+        Dim bf4 As String = "/images/104.gif"
+        Dim bf5 As String = "/images/105.gif"
+        Dim bf6 As String = "/images/106.gif"
+        Dim bf7 As String = "/images/107.gif"
+        Dim bf8 As String = "/images/108.gif"
+        Dim bf9 As String = "/images/109.gif"
+        Dim bn As String = "/images/10n.gif"
         '100 decode Display Out
         If A_2 = 0 Then
             PB01.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & bf0)
@@ -467,7 +467,7 @@ Public Class Form1
 
         ElseIf iT3a = 20 Then
             Timer3.Enabled = False
-            Bt_sport.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "\images\p_off.gif")
+            Bt_sport.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "/images/p_off.gif")
             Try
                 SerialPort1.Close()                        'Fermeture du Port
 
@@ -481,7 +481,7 @@ Public Class Form1
         Else
 
             If Lb_com4.Text = 1 Then
-                Bt_sport.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "\images\p_on.gif")
+                Bt_sport.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "/images/p_on.gif")
                 Timer3.Enabled = False
 
             End If
