@@ -21,6 +21,8 @@ Public Class Form1
         Lb_com2.Text = 0
         Lb_com3.Text = 0
         Lb_com4.Text = 0
+        Lb_Tx1a.Text = 0
+        Lb_Tx1b.Text = 0
 
         Z()
         Timer1.Enabled = True

@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ' Drives the real Form1 as the program does: Show runs Form1_Load, and the Private handlers are
 ' called by reflection. Timer1 and Timer2 are stopped so that only the test's own ticks count.
 Module Drive
@@ -12,7 +10,7 @@ Module Drive
     End Function
 
     Sub Raise(ByVal f As Form1, ByVal handler As String, Optional ByVal times As Integer = 1)
-        Dim m As MethodInfo = GetType(Form1).GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
+        Dim m As Reflection.MethodInfo = GetType(Form1).GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public)
         For i As Integer = 1 To times
             m.Invoke(f, New Object() {f, Nothing})
         Next
