@@ -185,9 +185,11 @@ Public Class Form1
                 SerialPort1.PortName = Lb_com3.Text                                     'Les setings du Port
                 SerialPort1.BaudRate = "9600"
                 SerialPort1.Parity = 0                                  'System.IO.Ports.Parity.None
-                ' Timer3 starts with the connect attempt, and its count begins from 0 here.
+                ' Timer3 starts with the connect attempt, and its count begins from 0 here. The board
+                ' must answer again, so Lb_com4 returns to 0. A failed open or a close stops Timer3.
                 Timer3.Enabled = True                                   '通信ラグを考慮
                 Lb_T3a.Text = 0
+                Lb_com4.Text = 0
                 Try
                     ' Speed returns to 0 on each connect, so the first frame after confirmation
                     ' carries 0.
@@ -195,6 +197,7 @@ Public Class Form1
                     SerialPort1.Open()                                      'Ouverture du Port
                     Tx_com1.Text = Lb_com3.Text & " に接続中"
                 Catch ex As Exception
+                    Timer3.Enabled = False
                     MessageBox.Show(ex.Message, "エラー")     'Fenetre dielog pour communiquer L'erreur
 
                     Bt_sport.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "/images/p_off.gif")
@@ -203,6 +206,7 @@ Public Class Form1
             Else
                 If SerialPort1.IsOpen = True Then                                               'Confirme de quelque se API est ouvert ou pas
                     Bt_sport.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & "/images/p_off.gif")
+                    Timer3.Enabled = False
 
                     Try
                         SerialPort1.Close()                                                         'Fermeture du Port
@@ -315,6 +319,8 @@ Public Class Form1
         Dim bf8 As String = "/images/108.gif"
         Dim bf9 As String = "/images/109.gif"
         Dim bn As String = "/images/10n.gif"
+        ' Each tick loads three new pictures; the ones they replace are disposed at the end.
+        Dim Old() As Image = {PB01.Image, PB02.Image, PB03.Image}
         '100 decode Display Out
         If A_2 = 0 Then
             PB01.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & bf0)
@@ -385,6 +391,9 @@ Public Class Form1
         ElseIf A_0 = 9 Then
             PB03.Image = System.Drawing.Bitmap.FromFile(System.Windows.Forms.Application.StartupPath & bf9)
         End If
+        For Each Im As Image In Old
+            Im.Dispose()
+        Next
 
     End Sub
 
@@ -405,10 +414,10 @@ Public Class Form1
             '--------------------------
             For i As Integer = 0 To buf.Length - 1                          ' 受信個数分繰り返し    
                 ' DataReceived runs on a thread-pool thread, not the UI thread, so each byte goes
-                ' to Rx_Main through Invoke, because the labels Rx_Main writes may only be touched
-                ' on the UI thread. Invoke waits for each call, so bytes are handled in arrival
-                ' order.
-                Invoke(Myd, New Object() {buf(i)})                          'オブジェクトの呼びだし
+                ' to Rx_Main through BeginInvoke, because the labels Rx_Main writes may only be
+                ' touched on the UI thread. BeginInvoke does not wait, so a Close on the UI thread,
+                ' which waits for this handler, cannot hang; the calls queue in arrival order.
+                BeginInvoke(Myd, New Object() {buf(i)})                     'オブジェクトの呼びだし
             Next
             '---データ受信スレッドへ---(Myd内に指定した Rx_Mainを実行)
         Catch ex As Exception
@@ -439,7 +448,7 @@ Public Class Form1
         End If
 
         ' A received 180 sets Lb_com4 to 1. That ends the wait in Timer3 and lets Tx_Data send
-        ' frames. Nothing in this form sets it back to 0.
+        ' frames. Bt_sport_Click sets it back to 0 on each connect.
         If B1 = 180 Then
             Lb_com4.Text = 1
         End If

@@ -50,7 +50,7 @@ Public Class Link
         Board.Flush()
     End Sub
 
-    ' Pumps the form's messages (DataReceived reaches Rx_Main through Invoke) until done is true.
+    ' Pumps the form's messages (DataReceived reaches Rx_Main through BeginInvoke) until done is true.
     Public Shared Function WaitFor(ByVal done As Func(Of Boolean)) As Boolean
         Dim deadline As Date = Now.AddSeconds(5)
         Do Until done() OrElse Now > deadline
@@ -135,6 +135,21 @@ Public Class SerialTests
             Raise(f, "Timer1_Tick")
             Assert.True(Link.WaitFor(Function() Link.Got().Length >= 8))
             Assert.Equal(New Byte() {250, 13, 0, 0, 250, 15, 0, 1}, Link.Got())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ReconnectWaitsForANew180()
+        Using f As Form1 = Answered()
+            Raise(f, "Bt_sport_Click")
+            Raise(f, "Bt_sport_Click")
+            Raise(f, "Timer3_Tick")
+            Assert.True(f.Timer3.Enabled)
+            Assert.True(Shows(f.Bt_sport.Image, "p_off"))
+            f.Timer3.Enabled = False
+            Raise(f, "Timer3_Tick")
+            Assert.True(Link.WaitFor(Function() Link.Got().Length >= 1))
+            Assert.Equal(New Byte() {251}, Link.Got())
         End Using
     End Sub
 
