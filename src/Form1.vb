@@ -55,7 +55,7 @@ Public Class Form1
         Lb_powU.Text = "1"
     End Sub
     Private Sub Bt_powU_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Bt_powU.MouseUp
-        Bt_powU.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Bt_powU.BackColor = Color.FromArgb(255, 255, 255)
         ' Clearing the flag on release means the speed changes only while the button is held.
         Lb_powU.Text = "0"
     End Sub
@@ -67,7 +67,7 @@ Public Class Form1
         Lb_powD.Text = "1"
     End Sub
     Private Sub Bt_powD_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Bt_powD.MouseUp
-        Bt_powD.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Bt_powD.BackColor = Color.FromArgb(255, 255, 255)
         Lb_powD.Text = "0"
     End Sub
     ''' <summary>
@@ -183,8 +183,8 @@ Public Class Form1
         Else
             If SerialPort1.IsOpen = False Then                                      'Confirme de quelque se API est ouvert ou pas
                 SerialPort1.PortName = Lb_com3.Text                                     'Les setings du Port
-                SerialPort1.BaudRate = "9600"
-                SerialPort1.Parity = 0                                  'System.IO.Ports.Parity.None
+                SerialPort1.BaudRate = 9600
+                SerialPort1.Parity = System.IO.Ports.Parity.None
                 ' Timer3 starts with the connect attempt, and its count begins from 0 here. The board
                 ' must answer again, so Lb_com4 returns to 0. A failed open or a close stops Timer3.
                 Timer3.Enabled = True                                   '通信ラグを考慮
@@ -223,9 +223,6 @@ Public Class Form1
     Private Sub ListBox1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListBox1.MouseClick
         ' The chosen name is kept in Lb_com3, which Bt_sport_Click uses as PortName.
         Lb_com3.Text = ListBox1.Text
-        Dim cpl As String
-
-        cpl = Lb_com3.Text
 
     End Sub
     Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
